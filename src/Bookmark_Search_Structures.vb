@@ -31,6 +31,8 @@ Public Class clsDocumentInfo
    Private m_strSubject As String
    Private m_strIndex As String
    Private m_strNodeKey As String
+   Private m_intPageOnePos As Integer
+   Private m_boolCopyAllowed As Boolean
 
    Friend Property DocTitle() As String
       Get
@@ -107,6 +109,27 @@ Public Class clsDocumentInfo
       End Get
       Set(ByVal Value As String)
          m_strNodeKey = Value
+      End Set
+   End Property
+
+   ''' <summary>
+   ''' The physical page on which printed page one stands.
+   ''' </summary>
+   Friend Property DocPageOnePos() As Integer
+      Get
+         Return m_intPageOnePos
+      End Get
+      Set(ByVal Value As Integer)
+         m_intPageOnePos = Value
+      End Set
+   End Property
+
+   Friend Property DocCopyAllowed() As Boolean
+      Get
+         Return m_boolCopyAllowed
+      End Get
+      Set(ByVal Value As Boolean)
+         m_boolCopyAllowed = Value
       End Set
    End Property
 

@@ -378,9 +378,6 @@ Public Class frmViewer
     End Property
 
     Friend Sub LoadPDF(ByVal strFilename As String, ByVal strP As String)
-        ' Removes every ".pdf" in the path, not only a trailing one, before the name reaches the
-        ' viewer.
-        strFilename = strFilename.Replace(".pdf", "")
         AxXpdfViewer1.loadFileWithPassword(strFilename, strP)
         UpdatePageNumber(AxXpdfViewer1)
 

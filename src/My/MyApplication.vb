@@ -10,6 +10,7 @@ Namespace My
         End Sub
 
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
+            gPath = System.Windows.Forms.Application.StartupPath
         End Sub
 
     End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' The "please wait" window that frmMain shows while the copy-protection check runs.
+''' </summary>
+Public Class frmWaitLoad
+
+End Class
