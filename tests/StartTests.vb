@@ -44,6 +44,22 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub EveryFormIsBuiltFromItsResourcesAndTheDialogsShowTheBookFiles()
+        MakeBook(New TestDoc With {.Pages = {"x"}})
+        m_frmMain = New frmMain
+        Assert.Equal(4, m_frmMain.ImageList1.Images.Count)
+
+        For Each frm As Form In New Form() {New frmSplash, New frmWaitLoad, New frmAbout, New frmDisclaimer, New frmHighlightColour}
+            frm.Show()
+            Pump()
+            If TypeOf frm Is frmDisclaimer Then
+                Assert.Contains("Terms of Use", CType(frm, frmDisclaimer).rtfDisclaimer.Text)
+            End If
+            frm.Close()
+        Next
+    End Sub
+
+    <Fact>
     Public Sub InitRegistersTheViewerControlInTheRegistry()
         StartBook(New clsEbookLogic, New TestDoc With {.Pages = {"x"}})
 

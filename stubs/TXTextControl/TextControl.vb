@@ -174,6 +174,7 @@ Namespace TXTextControl
                     Dim objFormat As clsFormat = colStack(colStack.Count - 1).Copy(strName, 0, 0)
                     If strName Like "h[1-6]" Then objFormat.Size = New Single() {24, 18, 14, 12, 10, 8}(CInt(strName.Substring(1)) - 1)
                     If strName Like "h[1-6]" OrElse strName = "b" OrElse strName = "strong" Then objFormat.Bold = True
+                    If strName = "a" Then objFormat.Fore = Color.Blue
                     For Each objMatch As Match In Regex.Matches(strTag, "\s(\w+)\s*=\s*(""[^""]*""|'[^']*'|[^\s""']+)")
                         ApplyStyle(objFormat, objMatch.Groups(1).Value.ToLower(), objMatch.Groups(2).Value.Trim(""""c, "'"c))
                     Next
