@@ -84,6 +84,13 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub TheOutputFolderHoldsTheCompiledHelpFile()
+        Dim strHelp As String = Path.Combine(Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "CALTEVAN.chm")
+
+        Assert.Equal("ITSF", Text.Encoding.ASCII.GetString(File.ReadAllBytes(strHelp), 0, 4))
+    End Sub
+
+    <Fact>
     Public Sub TermKeepsWindowAndPreferencesForTheNextRun()
         Dim objFirst As New clsEbookLogic
         Dim frmFirst As frmMain = StartBook(objFirst, New TestDoc With {.Pages = {"x", "y"}})
