@@ -256,9 +256,8 @@ Public Class clsEbookLogic
             m_boolHighlighting = CBool(GetSetting(m_strAppName, m_strSettings, "Highlighting", CStr(m_boolHighlighting)))
             m_boolContinuousMode = CBool(GetSetting(m_strAppName, m_strSettings, "ContinuousMode", CStr(m_boolContinuousMode)))
 
-            ' The ToggleHighlight button is checked while highlighting is off, so that its next
-            ' click turns highlighting on.
-            CType(m_frmMain.UltraToolbarsManager1.Tools("ToggleHighlight"), StateButtonTool).Checked = Not m_boolHighlighting
+            ' The ToggleHighlight button is checked while highlighting is on.
+            CType(m_frmMain.UltraToolbarsManager1.Tools("ToggleHighlight"), StateButtonTool).Checked = m_boolHighlighting
         Catch ex As Exception
         End Try
 

@@ -61,6 +61,7 @@ Public Class clsRegisterPDFViewer
                 regkey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(strKey & "X")
                 Microsoft.Win32.Registry.LocalMachine.DeleteSubKey(strKey & "X")
             End If
+            If regkey IsNot Nothing Then regkey.Close()
             Return True
         Catch ex As Exception
             Return False
@@ -78,6 +79,7 @@ Public Class clsRegisterPDFViewer
                 regkey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(strKey & "X")
                 Microsoft.Win32.Registry.CurrentUser.DeleteSubKey(strKey & "X")
             End If
+            If regkey IsNot Nothing Then regkey.Close()
             Return True
         Catch ex As Exception
             Return False
@@ -279,6 +281,7 @@ Public Class clsRegisterPDFViewer
                                     "\InprocServer32", False)
                 ' Try the value
                 Dim sTemp As String = CStr(regkey.GetValue(Nothing, ""))
+                regkey.Close()
                 ' An existing file at the registered path is taken as a working registration.
                 ' Otherwise the path is rewritten if the hive is writable.
                 If File.Exists(sTemp) Then
@@ -287,11 +290,9 @@ Public Class clsRegisterPDFViewer
                     ' Try to write the new path
                     If mbLocalMachineWriteAccess Then
                         ' Write access - correct the path
-                        WriteVal("HKLM", "SOFTWARE\Classes\" & strCLSIDKey & _
+                        ' The result of the rewrite is returned.
+                        Return WriteVal("HKLM", "SOFTWARE\Classes\" & strCLSIDKey & _
                                     "\InprocServer32", "@", msPathToOCX)
-                        ' True is returned once the path has been rewritten, without reading it
-                        ' back.
-                        Return True
                     Else
                         ' No Local Machine Write
                         ' OCX not registered or not at the expected location
@@ -382,17 +383,16 @@ Public Class clsRegisterPDFViewer
                     regkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("SOFTWARE\Classes\" & strCLSIDKey & _
                                         "\InprocServer32", False)
                     Dim sTemp As String = CStr(regkey.GetValue(Nothing, ""))
+                    regkey.Close()
                     If File.Exists(sTemp) Then
                         Return True
                     Else
                         ' Try to write the new path
                         If mbCurrentUserWriteAccess Then
                             ' Write access - correct the path
-                            WriteVal("HKCU", "SOFTWARE\Classes\" & strCLSIDKey & _
+                            ' As in the machine branch, the result of the rewrite is returned.
+                            Return WriteVal("HKCU", "SOFTWARE\Classes\" & strCLSIDKey & _
                                         "\InprocServer32", "@", msPathToOCX)
-                            ' As in the machine branch, True follows the rewrite without reading
-                            ' the value back.
-                            Return True
                         Else
                             ' No writing in user registry
                             ' OCX not registered or not at the expected location
@@ -404,12 +404,15 @@ Public Class clsRegisterPDFViewer
                     End If
                 Else
                     ' Without write access and without a complete set, this falls through to the
-                    ' default False and leaves sMsg unchanged.
+                    ' default False with the rights message.
                     If mbCurrentUserWriteAccess Then
                         ' write access - can change the registry
                         If InstallRegKeys("HKCU") Then Return True Else Return False
                     Else
                         ' No CU write access
+                        sMsg = "You need to have administrative or power user rights to use the software for the " & _
+                                "first time in order to allow COM component registration. " & _
+                                "Consult your IT department or Example Publishing (techhelp@publisher.example)."
                     End If
                 End If
             Else
@@ -429,11 +432,10 @@ Public Class clsRegisterPDFViewer
     End Function
     '
     Private Function InstallRegKeys(ByVal strRegLocation As String) As Boolean
-        ' Returns True if no exception detected
+        ' Returns True if every key was written
         Try
             ' WriteVal catches its own exceptions and reports them only through its return value,
-            ' so this Try sees almost nothing. True here means the sequence ran, not that every
-            ' key was written.
+            ' so the keys are read back at the end: a key that could not be written gives False.
             WriteVal(strRegLocation, "SOFTWARE\Classes\" & strCLSIDKey, "@", "XpdfViewer Class")
             WriteVal(strRegLocation, "SOFTWARE\Classes\" & strCLSIDKey & "\Control", "", "")
             ' msPathToOCX must be assigned through PathToOCX before CheckOCXRegistration runs,
@@ -472,7 +474,7 @@ Public Class clsRegisterPDFViewer
             WriteVal(strRegLocation, "SOFTWARE\Classes\" & strInterfaceKey2 & "\ProxyStubClsid", "", "")
             WriteVal(strRegLocation, "SOFTWARE\Classes\" & strInterfaceKey2 & "\ProxyStubClsid32", "", "")
             WriteVal(strRegLocation, "SOFTWARE\Classes\" & strInterfaceKey2 & "\TypeLib", "", "")
-            Return True
+            Return AllKeysExist(strRegLocation)
         Catch ex As Exception
             Return False
         End Try

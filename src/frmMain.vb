@@ -152,7 +152,7 @@ Public Class frmMain
             End If
 
         Catch ex As Exception
-
+            MsgBox("Error in frmMain_Load: " & vbNewLine & ex.Message)
         End Try
     End Sub
 
@@ -244,7 +244,7 @@ Public Class frmMain
                 Case "ToggleHighlight"
                     Try
                         Dim stbToggleHighlight As Infragistics.Win.UltraWinToolbars.StateButtonTool = CType(Me.UltraToolbarsManager1.Tools("ToggleHighlight"), Infragistics.Win.UltraWinToolbars.StateButtonTool)
-                        If stbToggleHighlight.Checked = False Then
+                        If stbToggleHighlight.Checked = True Then
                             m_objLogicClass.HighlightingOn()
                         Else
                             m_objLogicClass.HighlightingOff()

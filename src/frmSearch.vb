@@ -143,11 +143,9 @@ Public Class frmSearch
                 Me.Cursor = System.Windows.Forms.Cursors.Hand
             End If
             If m_boolMouseDown = True Then
-                ' The X difference is press minus current and the Y difference is current minus
-                ' press, so the two axes have opposite sign conventions. The case mapping below
-                ' depends on this.
+                ' Both differences are last point minus current, so the content follows the hand.
                 lngDiffX = CInt(m_dblMouseX - e.x)
-                lngDiffY = CInt(e.y - m_dblMouseY)
+                lngDiffY = CInt(m_dblMouseY - e.y)
                 'set rotation for the viewer
                 m_iRot = (.getPageRotation(.currentPage) + .rotate) Mod 360
 
@@ -163,6 +161,8 @@ Public Class frmSearch
                     Case Else   '0 = no rotation
                         .scrollBy(lngDiffX, lngDiffY)
                 End Select
+                m_dblMouseX = e.x
+                m_dblMouseY = e.y
             End If
         End With
     End Sub

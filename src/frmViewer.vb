@@ -119,10 +119,9 @@ Public Class frmViewer
         End If
 
         If m_boolMouseDown Then
-            ' Deltas are measured from the press point, not the previous move. X is start minus
-            ' current, but Y is current minus start.
+            ' Deltas are last point minus current on both axes, so the content follows the hand.
             dblNewX = m_dblMouseX - e.x
-            dblNewY = e.y - m_dblMouseY
+            dblNewY = m_dblMouseY - e.y
 
             ' Rotation is recomputed on every move, so a rotation change after the last page
             ' change still takes effect mid-drag.
@@ -141,6 +140,8 @@ Public Class frmViewer
                 Case Else
                     AxXpdfViewer1.scrollBy(dblNewX, dblNewY)
             End Select
+            m_dblMouseX = e.x
+            m_dblMouseY = e.y
 
         End If
 

@@ -214,6 +214,10 @@ Public Class SearchTests
         Assert.Equal(3, m_frmSearch.AxXpdfViewer1.currentPage)
         ClickLink("page break")
         Assert.Equal(2, m_frmSearch.AxXpdfViewer1.currentPage)
+        ' The hand drags the preview's page with the mouse.
+        m_frmSearch.AxXpdfViewer1.zoom = 400
+        m_frmSearch.AxXpdfViewer1.scrollBy(300, 300)
+        Assert.Equal(New Size(-10, -20), TestBook.Drag(m_frmSearch.AxXpdfViewer1, New Point(100, 100), New Point(105, 110), New Point(110, 120)))
     End Sub
 
     <Fact>

@@ -115,8 +115,8 @@ Public Class StartTests
             Assert.Equal(260, g_intTOCWidth)
             Assert.True(objNext.IsTermsOfUseViewed)
             Assert.True(objNext.IsCopyToHDAsked)
-            ' Highlighting comes back off: the toggle's next click turns it on.
-            Assert.True(CType(frmNext.UltraToolbarsManager1.Tools("ToggleHighlight"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked)
+            ' Highlighting comes back off, and so does its toggle button.
+            Assert.False(CType(frmNext.UltraToolbarsManager1.Tools("ToggleHighlight"), Infragistics.Win.UltraWinToolbars.StateButtonTool).Checked)
             Assert.False(frmNext.panMain.Controls.OfType(Of frmViewer)().Single().AxXpdfViewer1.continuousMode)
         Finally
             frmNext.Dispose()

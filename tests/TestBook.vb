@@ -136,6 +136,24 @@ Friend Module TestBook
         Next
     End Sub
 
+    ''' <summary>
+    ''' A left-button drag in the viewer: pressed at the first point, moved through the others and
+    ''' released at the last. Gives how far the viewer scrolled (the stand-in's scroll offsets).
+    ''' </summary>
+    Friend Function Drag(ByVal objViewer As AxXpdfViewer.AxXpdfViewer, ByVal ParamArray arrPoints() As Point) As Size
+        Dim objFlags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim fldX As FieldInfo = objViewer.GetType().GetField("m_intScrollX", objFlags)
+        Dim fldY As FieldInfo = objViewer.GetType().GetField("m_intScrollY", objFlags)
+        Dim szStart As New Size(CInt(fldX.GetValue(objViewer)), CInt(fldY.GetValue(objViewer)))
+        GetType(Control).GetMethod("OnMouseDown", objFlags).Invoke(objViewer, {New MouseEventArgs(MouseButtons.Left, 1, arrPoints(0).X, arrPoints(0).Y, 0)})
+        For Each ptMove As Point In arrPoints.Skip(1)
+            GetType(Control).GetMethod("OnMouseMove", objFlags).Invoke(objViewer, {New MouseEventArgs(MouseButtons.Left, 0, ptMove.X, ptMove.Y, 0)})
+        Next
+        Dim ptLast As Point = arrPoints(arrPoints.Length - 1)
+        GetType(Control).GetMethod("OnMouseUp", objFlags).Invoke(objViewer, {New MouseEventArgs(MouseButtons.Left, 1, ptLast.X, ptLast.Y, 0)})
+        Return New Size(CInt(fldX.GetValue(objViewer)), CInt(fldY.GetValue(objViewer))) - szStart
+    End Function
+
     Friend Sub Pump()
         For i As Integer = 1 To 5
             Application.DoEvents()

@@ -1,5 +1,4 @@
 Imports System.Linq
-Imports System.Reflection
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
@@ -51,14 +50,6 @@ Public Class ViewerTests
     Private Sub TypePage(ByVal frm As frmViewer, ByVal strPage As String)
         frm.txtGoTo.Text = strPage
         frm.cmdGoToPage.PerformClick()
-    End Sub
-
-    ' A left-button drag in the viewer, as the user marks an area.
-    Private Sub Drag(ByVal frm As frmViewer, ByVal x0 As Integer, ByVal y0 As Integer, ByVal x1 As Integer, ByVal y1 As Integer)
-        Dim objFlags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-        GetType(Control).GetMethod("OnMouseDown", objFlags).Invoke(frm.AxXpdfViewer1, {New MouseEventArgs(MouseButtons.Left, 1, x0, y0, 0)})
-        GetType(Control).GetMethod("OnMouseMove", objFlags).Invoke(frm.AxXpdfViewer1, {New MouseEventArgs(MouseButtons.Left, 0, x1, y1, 0)})
-        GetType(Control).GetMethod("OnMouseUp", objFlags).Invoke(frm.AxXpdfViewer1, {New MouseEventArgs(MouseButtons.Left, 1, x1, y1, 0)})
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -237,12 +228,22 @@ Public Class ViewerTests
         m_objLogic.SelectArea()
         Assert.True(frm.AxXpdfViewer1.selectMode)
         Assert.True(frm.SelectRectMode)
-        Drag(frm, 40, 30, 140, 80)
+        Drag(frm.AxXpdfViewer1, New Point(40, 30), New Point(140, 80))
         m_objLogic.ZoomToRect()
         m_objLogic.ClearRectangleCoords()
 
         Assert.True(frm.AxXpdfViewer1.zoom > 100)
         Assert.False(frm.AxXpdfViewer1.getSelection(0, 0, 0, 0))
+    End Sub
+
+    <Fact>
+    Public Sub DraggingWithTheHandMovesThePageWithTheMouse()
+        Dim frm As frmViewer = OpenA()
+        m_objLogic.SetDocZoom(400)
+        frm.AxXpdfViewer1.scrollBy(300, 300)
+
+        ' Right by 10 and down by 20 in two moves: the page follows the hand, once.
+        Assert.Equal(New Size(-10, -20), Drag(frm.AxXpdfViewer1, New Point(100, 100), New Point(105, 110), New Point(110, 120)))
     End Sub
 
     <Fact>
