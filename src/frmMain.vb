@@ -54,8 +54,8 @@ Public Class frmMain
 #Region " Form Events "
 
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Any exception skips the remaining startup steps without a message. The form still opens
-        ' with whatever was set up so far.
+        ' Any exception skips the remaining startup steps and is shown in a message. The form still
+        ' opens with whatever was set up so far.
         Try
             ' SetupToolbars does not use m_objLogicClass, so it can run before the logic class
             ' exists.

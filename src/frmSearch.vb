@@ -6,8 +6,8 @@ Public Class frmSearch
     Private mobjParentForm As frmMain
     Private m_objLogicClass As clsEbookLogic
     ''' <summary>
-    ''' Drag-to-pan state for the preview. The mouse fields hold the point where the button went
-    ''' down and are zeroed on release or leave.
+    ''' Drag-to-pan state for the preview. The mouse fields hold the last point of the drag and are
+    ''' zeroed on release or leave.
     ''' </summary>
     Private m_boolMouseDown As Boolean
     Private m_dblMouseX As Double
