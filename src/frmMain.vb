@@ -265,8 +265,8 @@ Public Class frmMain
                 Case "CopyText"
                     m_objLogicClass.ExtractText()
                 Case "Bookmarks"
-                    Dim stbToggleHighlight As Infragistics.Win.UltraWinToolbars.StateButtonTool = CType(Me.UltraToolbarsManager1.Tools("Bookmarks"), Infragistics.Win.UltraWinToolbars.StateButtonTool)
-                    If stbToggleHighlight.Checked = False Then
+                    Dim stbBookmarks As Infragistics.Win.UltraWinToolbars.StateButtonTool = CType(Me.UltraToolbarsManager1.Tools("Bookmarks"), Infragistics.Win.UltraWinToolbars.StateButtonTool)
+                    If stbBookmarks.Checked = False Then
                         m_objLogicClass.HidePDFBookmarks()
                     Else
                         m_objLogicClass.ShowPDFBookmarks()

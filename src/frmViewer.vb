@@ -91,8 +91,8 @@ Public Class frmViewer
     End Sub
 
     Private Sub AxXpdfViewer1_MouseMoveEvent(ByVal sender As System.Object, ByVal e As AxXpdfViewer.IXpdfViewerEvents_MouseMoveEvent) Handles AxXpdfViewer1.MouseMoveEvent
-        Dim dblNewX As Integer
-        Dim dblNewY As Integer
+        Dim intDiffX As Integer
+        Dim intDiffY As Integer
 
 
         With AxXpdfViewer1
@@ -120,8 +120,8 @@ Public Class frmViewer
 
         If m_boolMouseDown Then
             ' Deltas are last point minus current on both axes, so the content follows the hand.
-            dblNewX = m_dblMouseX - e.x
-            dblNewY = m_dblMouseY - e.y
+            intDiffX = m_dblMouseX - e.x
+            intDiffY = m_dblMouseY - e.y
 
             ' Rotation is recomputed on every move, so a rotation change after the last page
             ' change still takes effect mid-drag.
@@ -132,13 +132,13 @@ Public Class frmViewer
             ' downward drag scrolls by (-dy, dx) instead of (dx, dy).
             Select Case m_iRot
                 Case 270
-                    AxXpdfViewer1.scrollBy(dblNewY, -dblNewX)
+                    AxXpdfViewer1.scrollBy(intDiffY, -intDiffX)
                 Case 180
-                    AxXpdfViewer1.scrollBy(-dblNewX, -dblNewY)
+                    AxXpdfViewer1.scrollBy(-intDiffX, -intDiffY)
                 Case 90
-                    AxXpdfViewer1.scrollBy(-dblNewY, dblNewX)
+                    AxXpdfViewer1.scrollBy(-intDiffY, intDiffX)
                 Case Else
-                    AxXpdfViewer1.scrollBy(dblNewX, dblNewY)
+                    AxXpdfViewer1.scrollBy(intDiffX, intDiffY)
             End Select
             m_dblMouseX = e.x
             m_dblMouseY = e.y
