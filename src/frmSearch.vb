@@ -202,7 +202,7 @@ Public Class frmSearch
         AxXpdfViewer1.enableMouseMoveEvents = True
         ' Viewer settings are applied before anything is shown. With continuousMode False the
         ' viewer shows a single page, which the page buttons step through.
-        AxXpdfViewer1.enableMouseBtnEvents = CShort(32767)
+        AxXpdfViewer1.enableMouseBtnEvents = 32767
         AxXpdfViewer1.continuousMode = False
 
         ' LoadFile throws if Search.rtf is missing, and nothing in this handler catches it.
@@ -683,7 +683,7 @@ Public Class frmSearch
                     objViewer.currentPage = intPageNumber
                     UpdatePageNumber(objViewer)
                 Else
-                    MessageBox.Show("There is no page numbered '" & CStr(_strOldRoman) & "' in this document", "No Such Page", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("There is no page numbered '" & _strOldRoman & "' in this document", "No Such Page", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     UpdatePageNumber(objViewer)
                 End If
             Else   'else the user cancelled or there's an error

@@ -458,7 +458,7 @@ Public Class frmViewer
                     ' The target must be at or after page one and within 1..numPages.
                     If intGoto >= intPageOnePos AndAlso intGoto > 0 AndAlso intGoto <= .numPages Then
                         .currentPage = intGoto
-                        UpdatePageNumber(CType(AxXpdfViewer1, AxXpdfViewer.AxXpdfViewer))
+                        UpdatePageNumber(AxXpdfViewer1)
                     Else 'error
                         If intPageOnePos < 0 Then
                             ' Undoes the offset so the message shows the number the user typed.
@@ -467,7 +467,7 @@ Public Class frmViewer
                             MessageBox.Show("There is no page numbered '" & (intGoto - intPageOnePos + 1) & "' in this document", "No Such Page", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
 
-                        UpdatePageNumber(CType(AxXpdfViewer1, AxXpdfViewer.AxXpdfViewer))
+                        UpdatePageNumber(AxXpdfViewer1)
                     End If
                 Else
                     ' Roman input uses only I, V and X, in either case. The numeral is the leading
@@ -495,15 +495,15 @@ Public Class frmViewer
                         ' with pos 11, "x" opens page 10 but "xi" is rejected.
                         If intGoto >= 1 AndAlso intGoto < intPageOnePos Then
                             .currentPage = intGoto
-                            UpdatePageNumber(CType(AxXpdfViewer1, AxXpdfViewer.AxXpdfViewer))
+                            UpdatePageNumber(AxXpdfViewer1)
 
                         Else 'error
                             MessageBox.Show("There is no page numbered '" & strRoman & "' in this document", "No Such Page", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            UpdatePageNumber(CType(AxXpdfViewer1, AxXpdfViewer.AxXpdfViewer))
+                            UpdatePageNumber(AxXpdfViewer1)
                         End If
                     Else
                         ' Any other input just restores the displayed page number.
-                        UpdatePageNumber(CType(AxXpdfViewer1, AxXpdfViewer.AxXpdfViewer))
+                        UpdatePageNumber(AxXpdfViewer1)
                     End If
                 End If
 
