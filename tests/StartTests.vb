@@ -3,7 +3,7 @@ Imports System.Linq
 Imports Microsoft.Win32
 
 ''' <summary>
-''' The start jobs of clsEbookLogic (issue 6), run behind the copy-protection check: frmMain is
+''' The start jobs of clsEbookLogic, run behind the copy-protection check: frmMain is
 ''' built by TestBook.MakeMainForm, which runs init as frmMain_Load does.
 ''' </summary>
 Public Class StartTests

@@ -2,7 +2,7 @@ Imports System.Linq
 Imports Infragistics.Win.UltraWinToolbars
 
 ''' <summary>
-''' The viewer jobs of clsEbookLogic (issue 7), behind the copy-protection check: each is started
+''' The viewer jobs of clsEbookLogic, behind the copy-protection check: each is started
 ''' where the program starts it (frmViewer's buttons, page box and bookmark tree, or the
 ''' clsEbookLogic call of frmMain's toolbar handler).
 ''' </summary>
