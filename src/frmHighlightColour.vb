@@ -18,7 +18,7 @@ Public Class frmHighlightColour
 
     End Sub
 
-    Private Sub picBoxLightColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBoxGridColour1.Click, picBoxGridColour2.Click, picBoxGridColour3.Click, picBoxGridColour4.Click, picBoxGridColour5.Click, picBoxGridColour6.Click, picBoxGridColour7.Click, picBoxGridColour8.Click
+    Private Sub picBoxGridColour_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picBoxGridColour1.Click, picBoxGridColour2.Click, picBoxGridColour3.Click, picBoxGridColour4.Click, picBoxGridColour5.Click, picBoxGridColour6.Click, picBoxGridColour7.Click, picBoxGridColour8.Click
 
     ' Purpose : Handles a pictureboxes being clicked. Sets the forecolour of the highlight sample
     '           to the backcolour of the selected picturebox.
